@@ -1,0 +1,273 @@
+Imports System.Data.SqlServerCe
+Imports System.ComponentModel
+
+Public Class soldcancelled
+
+    Private otmeneno As Boolean
+    Private myconnec As SqlCeConnection
+
+    ''' <summary>
+    ''' Only the form closing cancels the worker; nothing closes the form after the worker stops, so
+    ''' the user has to close it again.
+    ''' </summary>
+    Private Sub soldcancelled_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+
+        'если идет процесс - отсылаем запрос на его отмену
+        If (bwSold.IsBusy) = True Then
+            bwSold.CancelAsync()
+            e.Cancel = True
+        End If
+
+    End Sub
+
+    Private Sub soldcancelled_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        showOrders()
+    End Sub
+
+    Public Sub showOrders()
+        ' Detached while the lists are cleared and refilled row by row, so no item query runs for
+        ' each added row; RunWorkerCompleted attaches it again.
+        RemoveHandler orderInfo.SelectionChanged, AddressOf orderInfo_SelectionChanged
+        otmeneno = False
+        lblOtmeneno.Visible = False
+        orderInfo.Rows.Clear()
+        DataGridView2.Rows.Clear()
+        If RadioSold.Checked = True Then
+            Me.Text = " Отгруженные заказы"
+        Else
+            Me.Text = " Отмененные заказы"
+        End If
+        ' Keeps the radio buttons and delete buttons locked while loading, since RunWorkerAsync
+        ' throws if the worker is still busy.
+        grouppanel.Enabled = False
+        bwSold.RunWorkerAsync()
+    End Sub
+
+    Private Sub orderInfo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles orderInfo.KeyDown
+        If e.KeyCode = Keys.Tab Then
+            ' Stops Tab from moving the current cell inside the grid.
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub orderInfo_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles orderInfo.SelectionChanged
+
+        Try
+            ' Uses the connection of the obzor form, opened for each selection and closed at the
+            ' end; if it cannot be opened, the item grid is left as it was.
+            If My.Forms.obzor.myConn.State <> ConnectionState.Open Then
+                My.Forms.obzor.myConn.Open()
+            End If
+        Catch ex As Exception
+            Try
+                If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then
+                    My.Forms.obzor.myConn.Close()
+                End If
+            Catch
+            End Try
+            Exit Sub
+        End Try
+
+        DataGridView2.Rows.Clear()
+        'далее делаем выборку( продавца ) из таблицы contacts
+        If orderInfo.CurrentCell Is Nothing Then
+            Exit Sub
+        End If
+
+        ' Rows with an empty order number have no items to look up.
+        If String.IsNullOrEmpty(CStr(orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value)) Then
+            Exit Sub
+        End If
+
+        Dim Selected_command As New SqlCeCommand
+        Dim Selected_reader As SqlCeDataReader
+        Dim contact_name(3) As String
+        If RadioSold.Checked = True Then
+            Selected_command.Connection = My.Forms.obzor.myConn
+            Selected_command.CommandText = "SELECT productID, productName, quantity, price FROM sold  WHERE orderN=@orderN"
+        Else
+            Selected_command.Connection = My.Forms.obzor.myConn
+            Selected_command.CommandText = "SELECT productID, productName, quantity, price FROM cancelled  WHERE orderN=@orderN"
+        End If
+        Selected_command.Parameters.AddWithValue("@orderN", orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value.ToString)
+        Selected_reader = Selected_command.ExecuteReader()
+        While Selected_reader.Read
+            contact_name.SetValue(Selected_reader.Item(0).ToString, 0)
+            contact_name.SetValue(Selected_reader.Item(1).ToString, 1)
+            contact_name.SetValue(Selected_reader.Item(2).ToString, 2)
+            contact_name.SetValue(Selected_reader.Item(3).ToString, 3)
+            DataGridView2.Rows.Add(contact_name)
+        End While
+
+        If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then
+            My.Forms.obzor.myConn.Close()
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' RadioCancelled flips its Checked state on every switch between the two lists, so this one
+    ''' handler covers both directions.
+    ''' </summary>
+    Private Sub RadioCancelled_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioCancelled.CheckedChanged
+        showOrders()
+    End Sub
+
+    Private Sub bwSold_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwSold.DoWork
+
+        myconnec = New SqlCeConnection
+        myconnec.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+
+        Dim Grab_Sold As SqlCeCommand
+        Dim Grab_Sold_Reader As SqlCeDataReader
+
+        Try
+            If myconnec.State <> ConnectionState.Open Then
+                myconnec.Open()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Try
+                If myconnec.State <> ConnectionState.Closed Then
+                    myconnec.Close()
+                End If
+            Catch
+            End Try
+            Exit Sub
+        End Try
+
+        Grab_Sold = New SqlCeCommand
+        Grab_Sold.Connection = myconnec
+
+        If RadioSold.Checked = True Then
+            ' The table holds one row per item; grouping gives one row per order, and MAX picks a
+            ' single date and customer name from its items.
+            Grab_Sold.CommandText = "SELECT orderN, MAX(reserveDate), max(customerName) FROM sold GROUP BY orderN"
+        Else
+            Grab_Sold.CommandText = "SELECT orderN, MAX(reserveDate), max(customerName) FROM cancelled GROUP BY orderN"
+        End If
+
+        Grab_Sold_Reader = Grab_Sold.ExecuteReader
+
+        While Grab_Sold_Reader.Read()
+
+            ' After a cancel request the remaining rows are still read but not shown, and the list
+            ' is flagged as cut short.
+            If bwSold.CancellationPending = False Then
+                ' Rows with a blank order number are skipped.
+                If Grab_Sold_Reader.Item(0).ToString.Trim() <> "" Then
+                    Dim contact_name(2) As String
+                    contact_name(0) = ""
+                    contact_name(1) = ""
+                    contact_name(2) = ""
+                    contact_name(0) = Grab_Sold_Reader.Item(0).ToString
+                    Dim datesince As String = Grab_Sold_Reader.Item(1).ToString
+                    ' Keeps only the first 10 characters of the date text; shorter text throws
+                    ' here.
+                    datesince = datesince.Substring(0, 10)
+                    contact_name(1) = datesince
+                    contact_name(2) = Grab_Sold_Reader.Item(2).ToString
+                    ' The percentage is not used; only the three-value array in UserState matters.
+                    bwSold.ReportProgress(1, contact_name)
+                End If
+            Else
+                otmeneno = True
+            End If
+
+        End While
+
+    End Sub
+
+    Private Sub bwSold_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bwSold.ProgressChanged
+        Dim contact_name() As String = CType(e.UserState, String())
+        Dim ROW As New DataGridViewRow
+        ROW.CreateCells(orderInfo)
+        ROW.SetValues(New Object() {contact_name(0), contact_name(1), contact_name(2)})
+        orderInfo.Rows.Add(ROW)
+    End Sub
+
+    Private Sub bwSold_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwSold.RunWorkerCompleted
+
+        'закрытие соединения
+        If myconnec.State <> ConnectionState.Closed Then
+            myconnec.Close()
+        End If
+
+        If otmeneno = True Then
+            lblOtmeneno.Visible = True
+        End If
+
+        If orderInfo.RowCount > 0 Then
+            ' The first row is selected while the handler is still detached, and this first
+            ' selection loads no items.
+            orderInfo.Rows(0).Cells(0).Selected = True
+            orderInfo.CurrentCell = orderInfo.SelectedCells(0)
+        End If
+
+        If orderInfo.RowCount > 0 Then
+            If Not orderInfo.CurrentCell Is Nothing Then
+                ' Deselecting and then reselecting with the handler attached raises
+                ' SelectionChanged once, which loads the items of the first order.
+                orderInfo.CurrentCell.Selected = False
+            End If
+            AddHandler orderInfo.SelectionChanged, AddressOf orderInfo_SelectionChanged
+            orderInfo.Rows(0).Cells(0).Selected = True
+            orderInfo.CurrentCell = orderInfo.SelectedCells(0)
+            orderInfo.Focus()
+        Else
+            AddHandler orderInfo.SelectionChanged, AddressOf orderInfo_SelectionChanged
+            ' With no orders there is no current cell and the item grid stays empty.
+            orderInfo.CurrentCell = Nothing
+        End If
+
+        grouppanel.Enabled = True
+
+    End Sub
+
+    Private Sub btnDelCanc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelCanc.Click
+        If MsgBox("Вы действительно хотите удалить все отмененные заказы?", _
+        MsgBoxStyle.YesNo, "Необходимо ваше подтверждение!") = MsgBoxResult.No Then Exit Sub
+        Try
+            If My.Forms.obzor.myConn.State <> ConnectionState.Open Then
+                My.Forms.obzor.myConn.Open()
+            End If
+            ' Any failure of the delete is ignored, and the connection is closed either way.
+            Dim Delete_command As New SqlCeCommand("DELETE FROM cancelled", My.Forms.obzor.myConn)
+            Delete_command.ExecuteNonQuery()
+        Catch
+        End Try
+        Try
+            If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then
+                My.Forms.obzor.myConn.Close()
+            End If
+        Catch
+        End Try
+        ' The list is reloaded only when it shows the kind of order just deleted.
+        If RadioCancelled.Checked = True Then
+            showOrders()
+        End If
+    End Sub
+
+    Private Sub btnDelSold_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelSold.Click
+        If MsgBox("Вы действительно хотите удалить все отгруженные заказы?", _
+        MsgBoxStyle.YesNo, "Необходимо ваше подтверждение!") = MsgBoxResult.No Then Exit Sub
+        Try
+            If My.Forms.obzor.myConn.State <> ConnectionState.Open Then
+                My.Forms.obzor.myConn.Open()
+            End If
+            Dim Delete_command As New SqlCeCommand("DELETE FROM sold", My.Forms.obzor.myConn)
+            Delete_command.ExecuteNonQuery()
+        Catch
+        End Try
+        Try
+            If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then
+                My.Forms.obzor.myConn.Close()
+            End If
+        Catch
+        End Try
+        ' The list is reloaded only when it shows the kind of order just deleted.
+        If RadioSold.Checked = True Then
+            showOrders()
+        End If
+    End Sub
+End Class

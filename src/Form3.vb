@@ -98,11 +98,10 @@ Public Class Form3
             ' Rows with a blank order number are not listed.
             If myReader.Item(0).ToString.Trim <> "" Then
                 ' Вынесем номер в таблицу
-                Dim rowarr(3) As String
+                Dim rowarr(2) As String
                 rowarr(0) = ""
                 rowarr(1) = ""
                 rowarr(2) = ""
-                rowarr(3) = ""
                 rowarr.SetValue(myReader.Item(0).ToString, 0)
                 Dim strdate As String = myReader.Item(1).ToString
                 ' Keeps the first ten characters of the date-time text, which is the date part. A
@@ -609,9 +608,9 @@ Public Class Form3
 
             mail2.From = New System.Net.Mail.MailAddress(useremail)
             mail2.To.Add(customerEmail2)
-            mail2.Subject = Form1.txtSubject.Text
+            mail2.Subject = smtpsubj
             mail2.SubjectEncoding = System.Text.Encoding.UTF8
-            mail2.Body = Form1.txtPisma.Text.ToString
+            mail2.Body = smtptxt
             mail2.BodyEncoding = System.Text.Encoding.UTF8
             Try
                 If OrderFormat2 = "EXCEL" Then
@@ -628,7 +627,8 @@ Public Class Form3
             SmtpMail.Send(mail2)
 
         Catch ex As Exception
-            ' Disposing the message also releases the attachment's hold on the invoice file.
+            ' Disposing the attachments releases their hold on the invoice file.
+            mail2.Attachments.Dispose()
             mail2.Dispose()
             ' While cancellation is pending the message set by ProgressChanged is kept.
             If Err.Number = 13 And Not bw3.CancellationPending Then
@@ -639,6 +639,7 @@ Public Class Form3
             End If
             Return False
         End Try
+        mail2.Attachments.Dispose()
         mail2.Dispose()
         Return True
     End Function
@@ -760,7 +761,7 @@ Public Class Form3
         If String.IsNullOrEmpty(orderInfo(0, orderInfo.CurrentCell.RowIndex).Value) Then
             Exit Sub
         End If
-        Dim rowarr(7) As String
+        Dim rowarr(6) As String
         ' The inner join drops order lines whose product has no warehouse row, so they are not
         ' shown here.
         Dim myCommand As SqlCeCommand = New SqlCeCommand("SELECT pending.productID, MAX(pending.productName), MAX(pending.quantity) AS maxquantity, MAX(pending.price) AS maxprice, MAX(warehouse.quantity) AS maxquantity1, MAX(warehouse.inTransiT) AS maxinTransiT FROM warehouse INNER JOIN pending ON warehouse.productID = pending.productID WHERE pending.orderN=@orderN GROUP BY pending.ProductID", myConnect)

@@ -90,7 +90,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("25")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property SMTPPort() As String
             Get
                 Return CType(Me("SMTPPort"), String)
@@ -101,7 +101,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("110")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property POP3Port() As String
             Get
                 Return CType(Me("POP3Port"), String)
@@ -123,7 +123,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("Счет на оплату")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property Subject() As String
             Get
                 Return CType(Me("Subject"), String)
@@ -134,7 +134,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("Счет на оплату во вложении.")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property Letter() As String
             Get
                 Return CType(Me("Letter"), String)

@@ -8,7 +8,6 @@ Namespace System.Data.SqlServerCe
 
     Public Class SqlCeConnection
         Friend ReadOnly Inner As New SqliteConnection()
-        Friend ReadOnly Readers As New List(Of SqlCeDataReader)
         Private source As String = ""
 
         ' "DataSource=<path>"; SQLite needs "/" in the file name it opens.
@@ -33,13 +32,7 @@ Namespace System.Data.SqlServerCe
             Run(Sub() Inner.Open())
         End Sub
 
-        ' Readers left open are closed with the connection, as SQL Server Compact allows.
         Public Sub Close()
-            SyncLock Readers
-                For Each r As SqlCeDataReader In Readers.ToArray()
-                    r.Close()
-                Next
-            End SyncLock
             Inner.Close()
         End Sub
 
@@ -136,7 +129,7 @@ Namespace System.Data.SqlServerCe
         End Function
 
         Public Function ExecuteReader() As SqlCeDataReader
-            Return New SqlCeDataReader(SqlCeConnection.Run(Function() Inner.ExecuteReader()), conn)
+            Return SqlCeConnection.Run(Function() New SqlCeDataReader(Inner.ExecuteReader()))
         End Function
     End Class
 
@@ -156,33 +149,34 @@ Namespace System.Data.SqlServerCe
         End Sub
     End Class
 
+    ' The rows are read at once, so that a reader left open holds no SQLite lock: SQL Server
+    ' Compact lets other connections write while a reader is open.
     Public Class SqlCeDataReader
-        Private ReadOnly inner As SqliteDataReader
-        Private ReadOnly conn As SqlCeConnection
+        Private ReadOnly rows As New List(Of Object())
+        Private current As Integer = -1
 
-        Friend Sub New(ByVal inner As SqliteDataReader, ByVal conn As SqlCeConnection)
-            Me.inner = inner
-            Me.conn = conn
-            SyncLock conn.Readers
-                conn.Readers.Add(Me)
-            End SyncLock
+        Friend Sub New(ByVal reader As SqliteDataReader)
+            Using reader
+                While reader.Read()
+                    Dim values(reader.FieldCount - 1) As Object
+                    reader.GetValues(values)
+                    rows.Add(values)
+                End While
+            End Using
         End Sub
 
         Public Function Read() As Boolean
-            Return SqlCeConnection.Run(Function() inner.Read())
+            current += 1
+            Return current < rows.Count
         End Function
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As Object
             Get
-                Return inner(index)
+                Return rows(current)(index)
             End Get
         End Property
 
         Public Sub Close()
-            inner.Close()
-            SyncLock conn.Readers
-                conn.Readers.Remove(Me)
-            End SyncLock
         End Sub
     End Class
 

@@ -1,1 +1,0 @@
-dotnet build tests/Tests.vbproj 2>&1 | grep -E " error |rror\(s\)" | sort -u; cd tests/bin/Debug/net48 && MONO_IOMAP=all timeout 600 xvfb-run -a mono xunit.console.exe Tests.dll -noappdomain "$@" 2>&1 | grep -v "^\s*at \|^$" | tail -60

@@ -5,9 +5,16 @@ Public Class Form1
 
     Public Sub New()
         InitializeComponent()
-        ' Starts the bindings at once, so that what other forms set here before the dialog is
-        ' first shown reaches My.Settings.
-        Me.BindingContext = New BindingContext()
+        ' Under Mono a binding works only once its control has a handle: made here, so that what
+        ' other forms set before the dialog is first shown reaches My.Settings and stays.
+        CreateHandles(Me)
+    End Sub
+
+    Private Sub CreateHandles(ByVal c As Control)
+        Dim h As IntPtr = c.Handle
+        For Each child As Control In c.Controls
+            CreateHandles(child)
+        Next
     End Sub
 
 End Class

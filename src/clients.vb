@@ -115,7 +115,7 @@ Public Class clients
             Exit Sub
         End If
         ' This only marks the row as deleted. The database row goes away on the next save.
-        dgvClients.Rows.Remove(dgvClients.CurrentRow)
+        CType(dgvClients.CurrentRow.DataBoundItem, DataRowView).Delete()
     End Sub
 
     Private Sub btnAddRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRow.Click

@@ -117,7 +117,7 @@ Public Class sklad
 
         ' Removing a bound row only marks its DataRow deleted in ds. The database row goes away on
         ' the next save.
-        dgvSklad.Rows.Remove(dgvSklad.CurrentRow)
+        CType(dgvSklad.CurrentRow.DataBoundItem, DataRowView).Delete()
 
     End Sub
 

@@ -119,7 +119,7 @@ Public Module UI
                    End Sub)
     End Sub
 
-    Private Sub AnswerWhen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+    Public Sub AnswerWhen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Dim tm As New System.Windows.Forms.Timer() With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms

@@ -5,8 +5,10 @@ Public Class Form1
 
     Public Sub New()
         InitializeComponent()
-        ' Under Mono a binding works only once its control has a handle: made here, so that what
-        ' other forms set before the dialog is first shown reaches My.Settings and stays.
+        ' Under Mono a binding works only once its control has a binding context and a handle: both
+        ' made here, so that what other forms set before the dialog is first shown reaches
+        ' My.Settings and stays.
+        Me.BindingContext = New BindingContext()
         CreateHandles(Me)
     End Sub
 

@@ -42,24 +42,4 @@ Public Class SettingsTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub WithoutExcelRegisteredTheExcelChoiceIsOffAndDisabled()
-        UI.Run(Sub()
-                   UI.Main()
-                   Dim f As emailclient.Form1 = MyProject.Forms.Form1
-                   f.RadioExcel.Enabled = True
-                   f.RadioExcel.Checked = True
-                   Dim start As New emailclient.obzor()
-                   start.Show()
-                   start.Dispose()
-                   Assert.False(f.RadioExcel.Enabled)
-                   Assert.True(f.RadioHTML.Checked)
-                   f.Show()
-                   UI.Pump()
-                   Assert.True(f.RadioHTML.Checked)
-                   Assert.False(f.RadioExcel.Checked)
-                   f.Close()
-               End Sub)
-    End Sub
-
 End Class

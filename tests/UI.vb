@@ -22,6 +22,9 @@ Public Module UI
         SyncLock work
             If Not started Then
                 Dim t As New Thread(Sub()
+                                        ' Where the program looks for registered programs (Excel); nothing is registered at first.
+                                        If IO.Directory.Exists("registry") Then IO.Directory.Delete("registry", True)
+                                        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", IO.Path.GetFullPath("registry"))
                                         ' The first form: Application.Exit asks it first, and it refuses.
                                         Dim sentinel As New Form() With {.ShowInTaskbar = False, .Opacity = 0}
                                         AddHandler sentinel.FormClosing, Sub(s, e)

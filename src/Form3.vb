@@ -200,6 +200,21 @@ Public Class Form3
             Exit Sub
         End If
 
+        copySettings()
+        orderN2 = orderInfo(0, orderInfo.CurrentCell.RowIndex).Value.ToString()
+        ' Success text is set first. Every failure path in the worker overwrites it, and
+        ' RunWorkerCompleted shows whatever it holds at the end.
+        strerror = "Заказ обработан. Счет отправлен"
+        frmMsg.Label1.Text = "Ждите... Идет обработка заказа"
+        ' All values the worker needs are copied into fields above, before the dialog opens.
+        frmMsg.ShowDialog()
+
+    End Sub
+
+    ''' <summary>
+    ''' Copies what sendAnswer needs from the settings, on the UI thread, before a worker starts.
+    ''' </summary>
+    Public Sub copySettings()
         ' убеждаемся, что порт указан числом
         If IsNumeric(Form1.SMTPPORTtxt.Text) Then
             smtpport = CInt(Form1.SMTPPORTtxt.Text)
@@ -214,22 +229,26 @@ Public Class Form3
         smtptxt = Form1.txtPisma.Text
         useremail = Form1.TextBox2.Text.ToString()
         passemail = Form1.TextBox3.Text.ToString()
-        orderN2 = orderInfo(0, orderInfo.CurrentCell.RowIndex).Value.ToString()
 
         sslilinet = False
         ' узнаем, нужно ли использовать ssl
         If Form1.CheckBox1.Checked Then
             sslilinet = True
         End If
-        ' Success text is set first. Every failure path in the worker overwrites it, and
-        ' RunWorkerCompleted shows whatever it holds at the end.
-        strerror = "Заказ обработан. Счет отправлен"
-        frmMsg.Label1.Text = "Ждите... Идет обработка заказа"
-        ' All values the worker needs are copied into fields above, before the dialog opens.
-        frmMsg.ShowDialog()
-
     End Sub
 
+    ''' <summary>
+    ''' Lets another worker (frmInfo's processing) run orderok for one order, after copySettings
+    ''' on the UI thread; format is what Form3_Load fixes. Hands back the outcome.
+    ''' </summary>
+    Public Function processOrder(ByVal orderN As String, ByVal format As String) As String
+        OrderFormat2 = format
+        myConnect.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+        orderN2 = orderN
+        strerror = "Заказ обработан. Счет отправлен"
+        orderok()
+        Return strerror
+    End Function
 
     ' обрабатываем заказ
     Public Sub orderok()

@@ -16,7 +16,10 @@ Namespace System.Data.SqlServerCe
                 Return "DataSource=" & source
             End Get
             Set(ByVal value As String)
-                source = Regex.Replace(value, "^\s*Data\s*Source\s*=\s*", "", RegexOptions.IgnoreCase).Replace("\", "/")
+                Dim path As String = Regex.Replace(value, "^\s*Data\s*Source\s*=\s*", "", RegexOptions.IgnoreCase).Replace("\", "/")
+                ' Setting the same database again changes nothing, even while the connection is open.
+                If path = source AndAlso Inner.State <> ConnectionState.Closed Then Return
+                source = path
                 Inner.ConnectionString = "Data Source=" & source & ";Version=3;Default Timeout=30"
             End Set
         End Property

@@ -48,7 +48,7 @@ Partial Class frmInfo
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(132, 112)
+        Me.Button1.Location = New System.Drawing.Point(132, 116)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(100, 28)
         Me.Button1.TabIndex = 0
@@ -66,7 +66,7 @@ Partial Class frmInfo
         '
         'frmInfo
         '
-        Me.ClientSize = New System.Drawing.Size(364, 152)
+        Me.ClientSize = New System.Drawing.Size(364, 156)
         Me.ControlBox = False
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.count1)

@@ -16,6 +16,7 @@ Public Module UI
     Public ExitCalls As Integer
     ' A failure inside an answer to a dialog, which runs in the dialog's message loop.
     Private answerFailure As Exception
+    Private ReadOnly answeredBoxes As New List(Of Form)
 
     ''' <summary>Runs a test's body on the forms' thread and hands back its failure.</summary>
     Public Sub Run(ByVal body As Action)
@@ -52,6 +53,10 @@ Public Module UI
                          failure = ex
                      Finally
                          CloseDialogs()
+                         For Each box As Form In answeredBoxes
+                             box.Dispose()
+                         Next
+                         answeredBoxes.Clear()
                          If answerFailure IsNot Nothing Then failure = answerFailure
                          done.Set()
                      End Try
@@ -119,6 +124,8 @@ Public Module UI
                    Sub(f)
                        seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                        f.DialogResult = result
+                       ' Left to the finalizer, the box would fail at the runner's exit under Mono.
+                       answeredBoxes.Add(f)
                    End Sub)
     End Sub
 

@@ -121,6 +121,34 @@ Public Class PendingOrdersTests
     End Sub
 
     <Fact>
+    Public Sub TheWaitingDialogCannotBeClosedWhileTheOrderRunsAndItsButtonCancelsIt()
+        UI.Run(Sub()
+                   Arrange()
+                   Mail.Setup()
+                   UI.Main()
+                   ' The Excel invoice takes a few seconds, time enough to cancel.
+                   emailclient.My.MyProject.Forms.Form1.RadioExcel.Checked = True
+                   Dim outcome As String = Nothing
+                   InPending(Sub(f)
+                                 UI.Answer(Of emailclient.frmMsg)(Sub(m)
+                                                                      UI.Pump(Function() f.bw3.IsBusy)
+                                                                      m.Close()
+                                                                      Assert.True(m.Visible)
+                                                                      m.Button1.PerformClick()
+                                                                      UI.Pump(Function() Not f.bw3.IsBusy, 60)
+                                                                      UI.Pump()
+                                                                      outcome = m.Label1.Text
+                                                                      m.Button1.PerformClick()
+                                                                  End Sub)
+                                 f.approveOrder.PerformClick()
+                             End Sub)
+                   Assert.Equal("Обработка заказа была отменена", outcome)
+                   Assert.Empty(Mail.Inbox("buyer@example.com"))
+                   Assert.Equal(2, UI.Query("SELECT orderN FROM pending").Count)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CancellingAPendingOrderMovesItToCancelled()
         UI.Run(Sub()
                    Arrange()

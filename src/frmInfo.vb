@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Data.SqlServerCe
-Imports MailKit
 Imports MailKit.Net.Pop3
 Imports MailKit.Security
 Imports MimeKit

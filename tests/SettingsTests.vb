@@ -7,7 +7,6 @@ Public Class SettingsTests
     Public Sub EveryValueEnteredIsKeptAfterARestartAndOnAnotherThread()
         UI.Run(Sub()
                    UI.Main()
-                   Dim f As emailclient.Form1 = MyProject.Forms.Form1
                    UI.Answer(Of emailclient.Form1)(Sub(s)
                                                         s.TextBox2.Text = "shop@example.com"
                                                         s.TextBox3.Text = "pa55"

@@ -3,7 +3,6 @@ Imports System.Data.SqlServerCe
 Imports System.Reflection
 Imports System.Threading
 
-
 ''' <summary>
 ''' Runs the program's forms on one thread, as the program does: My.Forms default instances are per
 ''' thread. Dialogs that a step opens are answered by timers on that thread.

@@ -105,8 +105,8 @@ Public Class Form3
                 rowarr.SetValue(myReader.Item(0).ToString, 0)
                 Dim strdate As String = myReader.Item(1).ToString
                 ' Keeps the first ten characters of the date-time text, which is the date part. A
-                ' value shorter than ten characters throws here.
-                strdate = strdate.Substring(0, 10)
+                ' value shorter than ten characters is kept whole.
+                strdate = Strings.Left(strdate, 10)
                 rowarr.SetValue(strdate, 1)
                 rowarr.SetValue(myReader.Item(2).ToString, 2)
                 orderInfo.Rows.Add(rowarr)

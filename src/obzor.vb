@@ -103,18 +103,15 @@ Public Class obzor
 
         End Try
 
-        ' Without the Excel interop assembly the Excel option is disabled. This branch returns
-        ' before the session handler and the connection below are set up.
+        ' Without the Excel interop assembly the Excel option is disabled.
         If chekfileexist(Application.StartupPath.ToString & "\Interop.Microsoft.Office.Interop.Excel.dll") = False Then
 
             If Form1.RadioExcel.Checked = True Then
                 Form1.RadioExcel.Checked = False
                 Form1.RadioHTML.Checked = True
                 Form1.RadioExcel.Enabled = False
-                Exit Sub
             Else
                 Form1.RadioExcel.Enabled = False
-                Exit Sub
 
             End If
 
@@ -173,9 +170,9 @@ Public Class obzor
                 dataItem.SetValue("" + myreader(0).ToString(), 0)
                 dataItem.SetValue("" + myreader(3).ToString(), 3)
                 Dim dataStrdate As String = "" + myreader(2).ToString()
-                ' Keeps the first 10 characters as the date. Text shorter than that, such as from
-                ' an empty reserveDate, throws here.
-                dataStrdate = dataStrdate.Substring(0, 10)
+                ' Keeps the first 10 characters as the date; shorter text, such as from an empty
+                ' reserveDate, is kept whole.
+                dataStrdate = Strings.Left(dataStrdate, 10)
 
 
                 dataItem.SetValue(dataStrdate, 2)

@@ -162,9 +162,9 @@ Public Class soldcancelled
                     contact_name(2) = ""
                     contact_name(0) = Grab_Sold_Reader.Item(0).ToString
                     Dim datesince As String = Grab_Sold_Reader.Item(1).ToString
-                    ' Keeps only the first 10 characters of the date text; shorter text throws
-                    ' here.
-                    datesince = datesince.Substring(0, 10)
+                    ' Keeps only the first 10 characters of the date text; shorter text is kept
+                    ' whole.
+                    datesince = Strings.Left(datesince, 10)
                     contact_name(1) = datesince
                     contact_name(2) = Grab_Sold_Reader.Item(2).ToString
                     ' The percentage is not used; only the three-value array in UserState matters.

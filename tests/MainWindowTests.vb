@@ -57,12 +57,25 @@ Public Class MainWindowTests
                    UI.ClearDatabase()
                    Reserve("1", 0)
                    Reserve("2", 1)
+                   UI.Exec("INSERT INTO reserved(orderN, customerName) VALUES('3', 'ООО Ромашка')")
                    Dim f As emailclient.obzor = Select_(UI.Main(), "2")
-                   Assert.Equal(2, f.orderInfo.RowCount)
+                   Assert.Equal(3, f.orderInfo.RowCount)
+                   Assert.Equal("", f.orderInfo.Rows(2).Cells(2).Value)
                    Assert.Equal({"1", "", "2026-12-01", "ООО Ромашка"}, f.orderInfo.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))
                    Assert.Equal("оплачен", f.orderInfo.Rows(1).Cells(1).Value)
                    Assert.Equal(2, f.DataGridView2.RowCount)
                    Assert.Equal("24", f.zakazSum.Text.Replace(",", ".").TrimEnd("0"c).TrimEnd("."c))
+
+                   ' A start without the Excel interop assembly, with invoices in HTML only.
+                   IO.File.Move("Interop.Microsoft.Office.Interop.Excel.dll", "Interop.hidden")
+                   Try
+                       Dim htmlOnly As New emailclient.obzor()
+                       htmlOnly.Show()
+                       Assert.Equal(3, htmlOnly.orderInfo.RowCount)
+                       htmlOnly.Dispose()
+                   Finally
+                       IO.File.Move("Interop.hidden", "Interop.Microsoft.Office.Interop.Excel.dll")
+                   End Try
                End Sub)
     End Sub
 

@@ -200,12 +200,14 @@ Public Class RegisterTests
                    Order("sold", "5", 2)
                    Order("sold", "6", 1)
                    Order("cancelled", "7", 3)
+                   UI.Exec("INSERT INTO sold(orderN, customerName) VALUES('8', 'ООО Ромашка')")
                    Dim seen As New List(Of String)
                    Open(Of emailclient.soldcancelled)(UI.Main().soldcancellbtn,
                        Sub(s)
                            UI.Pump(Function() s.grouppanel.Enabled)
                            Assert.Equal({"5", "2026-11-30", "ООО Ромашка"}, s.orderInfo.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))
-                           Assert.Equal(2, s.orderInfo.RowCount)
+                           Assert.Equal(3, s.orderInfo.RowCount)
+                           Assert.Equal("", s.orderInfo.Rows(2).Cells(1).Value)
                            Assert.Equal(2, s.DataGridView2.RowCount)
                            s.RadioCancelled.Checked = True
                            UI.Pump(Function() s.grouppanel.Enabled)

@@ -331,9 +331,10 @@ Public Class Form3
         Dim myCommand4 As SqlCeCommand = New SqlCeCommand("SELECT clientEmail FROM clients WHERE clientID=@clientID", myConnect)
         myCommand4.Parameters.AddWithValue("@clientID", customer2.ToString)
         Dim myReader4 As SqlCeDataReader = myCommand4.ExecuteReader
-        ' Expects the client row to exist. Read is not checked before Item(0).
-        myReader4.Read()
-        customerEmail2 = myReader4.Item(0).ToString
+        ' A client missing from the clients table leaves the address empty.
+        If myReader4.Read() Then
+            customerEmail2 = myReader4.Item(0).ToString
+        End If
 
         ' если у клиента не указан e-mail
         If customerEmail2.Trim = "" Then

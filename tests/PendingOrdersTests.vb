@@ -112,9 +112,12 @@ Public Class PendingOrdersTests
                                  UI.Exec("UPDATE pending SET customer='C2'")
                                  f.pokazat()
                                  outcomes.Add(Approve(f))
+                                 UI.Exec("UPDATE pending SET customer='C9'")
+                                 outcomes.Add(Approve(f))
                              End Sub)
                    Assert.Equal({"Не указан сервер SMTP", "В настройках не указан пароль!", "В настройках не указан адрес e-mail"}, seen)
                    Assert.Equal({"Сбой при отправке сообщения электронной почты." & vbNewLine & "Счет не отправлен!",
+                                 "Клиент без адреса e-mail" & vbNewLine & "Отправка счета невозможна",
                                  "Клиент без адреса e-mail" & vbNewLine & "Отправка счета невозможна"}, outcomes)
                    Assert.Empty(Mail.Inbox("buyer@example.com"))
                    Assert.Equal(2, UI.Query("SELECT orderN FROM pending").Count)

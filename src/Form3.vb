@@ -369,7 +369,7 @@ Public Class Form3
     ''' <summary>
     ''' Fills &lt;ordern&gt;, &lt;orderdate&gt;, &lt;clientline1&gt;..&lt;clientline3&gt; and
     ''' &lt;order&gt; in the template. Returns False only when reading the template, building the
-    ''' text or opening the file fails.
+    ''' text, or opening or writing the file fails.
     ''' </summary>
     Public Function makeORDERhtml2() As Boolean
 
@@ -400,8 +400,8 @@ Public Class Form3
 
             For i2 As Integer = 0 To product2.Length - 1
                 strproduct = strproduct & "<tr>"
-                strproduct = strproduct & "<td>" & productNames2(i2).ToString & "</td>"
-                strproduct = strproduct & "<td>" & productMeasure2(i2).ToString & "</td>"
+                strproduct = strproduct & "<td>" & Replace(Replace(Replace(productNames2(i2).ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</td>"
+                strproduct = strproduct & "<td>" & Replace(Replace(Replace(productMeasure2(i2).ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</td>"
                 strproduct = strproduct & "<td>" & strquantity2(i2).ToString & "</td>"
                 strproduct = strproduct & "<td>" & price2(i2).ToString & "</td>"
                 strproduct = strproduct & "<td>" & nds2(i2).ToString & "</td>"
@@ -429,8 +429,14 @@ Public Class Form3
             writer = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".html", False, System.Text.Encoding.GetEncoding(1251))
             writer.Write(strsend)
         Catch ex As Exception
+            ' A partly written invoice is closed and not sent.
+            Try
+                writer.Close()
+            Catch
+            End Try
+            writer = Nothing
         End Try
-        ' A null writer means the file could not be opened.
+        ' A null writer means the file could not be opened or written.
         If writer IsNot Nothing Then
             writer.Close()
         Else
@@ -507,36 +513,44 @@ Public Class Form3
         Dim oBook As Microsoft.Office.Interop.Excel.Workbook
         Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
 
-        ' Adding a workbook from the .xlt creates a new book and leaves the template file
-        ' unchanged.
-        oBook = oBooks.Add((Application.StartupPath.ToString & "\template.xlt"))
-        ' The template must contain a sheet with this exact name.
-        oSheet = oBook.Worksheets("заказ")
-        oSheet.Activate()
+        Try
+            ' Adding a workbook from the .xlt creates a new book and leaves the template file
+            ' unchanged.
+            oBook = oBooks.Add((Application.StartupPath.ToString & "\template.xlt"))
+            ' The template must contain a sheet with this exact name.
+            oSheet = oBook.Worksheets("заказ")
+            oSheet.Activate()
 
-        ' F1 gets the order number, B10–B12 the client lines and F2 the date. Product lines start
-        ' at row 17.
-        oSheet.Range(oSheet.Cells(1, 6), oSheet.Cells(1, 6)).Value = orderN2.ToString
-        oSheet.Range(oSheet.Cells(10, 2), oSheet.Cells(10, 2)).Value = customerName2.ToString
-        oSheet.Range(oSheet.Cells(11, 2), oSheet.Cells(11, 2)).Value = customerAdress2.ToString
-        oSheet.Range(oSheet.Cells(12, 2), oSheet.Cells(12, 2)).Value = customerBank2.ToString
-        oSheet.Range(oSheet.Cells(2, 6), oSheet.Cells(2, 6)).Value = Now.Day.ToString + "." + Now.Month.ToString + "." + Now.Year.ToString
+            ' F1 gets the order number, B10–B12 the client lines and F2 the date. Product lines start
+            ' at row 17.
+            oSheet.Range(oSheet.Cells(1, 6), oSheet.Cells(1, 6)).Value = orderN2.ToString
+            oSheet.Range(oSheet.Cells(10, 2), oSheet.Cells(10, 2)).Value = customerName2.ToString
+            oSheet.Range(oSheet.Cells(11, 2), oSheet.Cells(11, 2)).Value = customerAdress2.ToString
+            oSheet.Range(oSheet.Cells(12, 2), oSheet.Cells(12, 2)).Value = customerBank2.ToString
+            oSheet.Range(oSheet.Cells(2, 6), oSheet.Cells(2, 6)).Value = Now.Day.ToString + "." + Now.Month.ToString + "." + Now.Year.ToString
 
 
-        For i As Integer = 0 To product2.Length - 1
-            oSheet.Range(oSheet.Cells(17 + i, 2), oSheet.Cells(17 + i, 2)).Value = productNames2(i).ToString
-            oSheet.Range(oSheet.Cells(17 + i, 3), oSheet.Cells(17 + i, 3)).Value = productMeasure2(i).ToString
-            oSheet.Range(oSheet.Cells(17 + i, 4), oSheet.Cells(17 + i, 4)).Value = strquantity2(i).ToString
-            oSheet.Range(oSheet.Cells(17 + i, 6), oSheet.Cells(17 + i, 6)).Value = price2(i).ToString
-            oSheet.Range(oSheet.Cells(17 + i, 7), oSheet.Cells(17 + i, 7)).Value = nds2(i).ToString
-        Next
+            For i As Integer = 0 To product2.Length - 1
+                oSheet.Range(oSheet.Cells(17 + i, 2), oSheet.Cells(17 + i, 2)).Value = productNames2(i).ToString
+                oSheet.Range(oSheet.Cells(17 + i, 3), oSheet.Cells(17 + i, 3)).Value = productMeasure2(i).ToString
+                oSheet.Range(oSheet.Cells(17 + i, 4), oSheet.Cells(17 + i, 4)).Value = strquantity2(i).ToString
+                oSheet.Range(oSheet.Cells(17 + i, 6), oSheet.Cells(17 + i, 6)).Value = price2(i).ToString
+                oSheet.Range(oSheet.Cells(17 + i, 7), oSheet.Cells(17 + i, 7)).Value = nds2(i).ToString
+            Next
 
-        ' Alerts are off so that overwriting an existing .xls does not open a prompt.
-        oExcel.DisplayAlerts = False
-        ' xlWorkbookNormal writes the .xls format that matches the extension and the name
-        ' sendAnswer attaches.
-        oBook.SaveAs((Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".xls"), Excel.XlFileFormat.xlWorkbookNormal, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Excel.XlSaveAsAccessMode.xlNoChange, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
-        oExcel.DisplayAlerts = True
+            ' Alerts are off so that overwriting an existing .xls does not open a prompt.
+            oExcel.DisplayAlerts = False
+            ' xlWorkbookNormal writes the .xls format that matches the extension and the name
+            ' sendAnswer attaches.
+            oBook.SaveAs((Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".xls"), Excel.XlFileFormat.xlWorkbookNormal, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Excel.XlSaveAsAccessMode.xlNoChange, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
+            oExcel.DisplayAlerts = True
+        Catch
+            ' Excel is closed, without saving, also when filling or saving the book fails.
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
+            NAR(oExcel)
+            Throw
+        End Try
 
         ' The sheet is released before the book is closed, and the books before Quit.
         NAR(oSheet)
@@ -634,13 +648,14 @@ Public Class Form3
             mail2.BodyEncoding = System.Text.Encoding.UTF8
             Try
                 If OrderFormat2 = "EXCEL" Then
-                    ' A missing invoice file does not stop the send; the letter then goes out
-                    ' without an attachment.
+                    ' An invoice file that cannot be attached stops the send.
                     mail2.Attachments.Add(New System.Net.Mail.Attachment(Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".xls"))
                 Else
                     mail2.Attachments.Add(New System.Net.Mail.Attachment(Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".html"))
                 End If
             Catch
+                If Not bw3.CancellationPending Then strerror = "Не удалось приложить файл счета к письму." & vbNewLine & "Счет не отправлен!"
+                Throw
             End Try
             mail2.DeliveryNotificationOptions = Net.Mail.DeliveryNotificationOptions.OnFailure
             mail2.ReplyTo = New System.Net.Mail.MailAddress(useremail)
@@ -679,9 +694,10 @@ Public Class Form3
 
     ''' <summary>
     ''' Reloading removes a moved order from the list and shows the outcome text in the waiting
-    ''' dialog.
+    ''' dialog. A worker that stopped on an error shows the error instead of the preset success.
     ''' </summary>
     Private Sub bw3_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw3.RunWorkerCompleted
+        If e.Error IsNot Nothing Then strerror = "Заказ не обработан" & vbNewLine & e.Error.Message
         frmMsg.Label1.Text = strerror
         pokazat()
         obzor.showOrders()

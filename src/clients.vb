@@ -11,9 +11,10 @@ Public Class clients
         If ds2.GetChanges Is Nothing = False Then
             tt = MsgBox("Сохранить изменения?", vbYesNo, "Информация была изменена")
             If tt = vbYes Then
-                ' The handler ignores its arguments, so calling it with Nothing is enough. Closing
-                ' goes ahead even if the save fails.
+                ' The handler ignores its arguments, so calling it with Nothing is enough. If the
+                ' save fails, the edits are still there and the form stays open.
                 btnChanges_Click(Nothing, Nothing)
+                If ds2.GetChanges IsNot Nothing Then e.Cancel = True
             End If
         End If
         If tmr1.Enabled = True Then
@@ -102,11 +103,13 @@ Public Class clients
         Catch ex As SqlCeException
             If ex.NativeError = 25005 Then
                 MsgBox("Имеется пустая строка, либо отсутствует значение в колонке ID", MsgBoxStyle.Information, "Изменения не сохранены")
+                ' Error 25005 throws away every unsaved edit by reloading the table from the
+                ' database. Other failures keep the edits, so that they can be corrected.
+                ds2.Clear()
+                ada.Fill(ds2, "clients")
+            Else
+                MsgBox(ex.Message, MsgBoxStyle.Information, "Изменения не сохранены")
             End If
-            ' Any SqlCeException throws away every unsaved edit by reloading the table from the
-            ' database. Only error 25005 gets its own message; other failures reload silently.
-            ds2.Clear()
-            ada.Fill(ds2, "clients")
         End Try
     End Sub
 
@@ -165,7 +168,10 @@ Public Class clients
             NewDR("clientAdress") = txtAdress.Text
             NewDR("clientBank") = txtBank.Text
             ds2.Tables("clients").Rows.Add(NewDR)
-        Catch
+        Catch ex As Exception
+            ' The entry stays in the fields, so that it can be corrected.
+            MsgBox(ex.Message, vbOKOnly, "Клиент не добавлен")
+            Exit Sub
         End Try
 
         txtID.Text = ""

@@ -299,11 +299,10 @@ Public Class obzor
                     myConnCommand.Transaction = myTrans
 
                     Dim myreader As SqlCeDataReader = myConnCommand.ExecuteReader()
-                    myreader.Read()
                     Dim warquan As Int32 = 0
                     ' A missing or non-numeric warehouse quantity counts as 0, so such an item
                     ' cannot be shipped unless its quantity is 0.
-                    If IsNumeric(("" + myreader(0).ToString())) Then
+                    If myreader.Read() AndAlso IsNumeric(("" + myreader(0).ToString())) Then
                         warquan = CInt(("" + myreader(0).ToString()))
 
                     End If
@@ -331,9 +330,9 @@ Public Class obzor
 
             myTrans.Commit()
         Catch ex As Exception
-            ' The error is not shown; only the stock message above tells the user why nothing
-            ' changed.
+            ' Low stock has had its message above; any other error is shown here.
             myTrans.Rollback()
+            If ex.Message <> "На складе недостаточное количество товара!" Then MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Отгрузка невозможна")
         End Try
 
         Try

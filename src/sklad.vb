@@ -20,8 +20,10 @@ Public Class sklad
             ' 6 is the Yes result of MsgBox.
             If n = 6 Then
 
-                ' The save handler ignores sender and e, so Nothing is passed for both.
+                ' The save handler ignores sender and e, so Nothing is passed for both. If the
+                ' save fails, the form stays open with the changes.
                 btnChanges_Click(Nothing, Nothing)
+                If ds.GetChanges IsNot Nothing Then e.Cancel = True
 
             End If
         End If
@@ -101,11 +103,13 @@ Public Class sklad
         Catch ex As SqlCeException
 
             ' This native error is reported to the user as an empty row or a missing ID. Any other
-            ' SqlCeException is ignored, and the label is not updated.
+            ' SqlCeException is shown as it is, and the label is not updated.
             If ex.NativeError = 25005 Then
                 MsgBox("Имеется пустая строка, либо отсутствует значение в колонке ID", MsgBoxStyle.Information, "Изменения не сохранены")
                 Exit Sub
 
+            Else
+                MsgBox(ex.Message, MsgBoxStyle.Information, "Изменения не сохранены")
             End If
 
         End Try
@@ -219,7 +223,7 @@ Public Class sklad
         End If
 
         ' Text is converted to the column types on assignment. If a conversion or Add fails, the
-        ' row is silently dropped, and the inputs are still cleared below.
+        ' error is shown and the inputs are kept.
         Try
             Dim r As DataRow = ds.Tables("warehouse").NewRow
 
@@ -233,8 +237,9 @@ Public Class sklad
 
             ds.Tables("warehouse").Rows.Add(r)
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Товар не добавлен")
+            Exit Sub
         End Try
         txtID.Text = ""
         txtName.Text = ""
@@ -354,12 +359,13 @@ Public Class sklad
 
             writer.WriteLine("</tr>")
 
-            ' Rows follow the grid's current order, and deleted rows are left out.
+            ' Rows follow the grid's current order, and deleted rows are left out. In names and
+            ' units, &, < and > are written as entities.
             For Each row As DataGridViewRow In dgvSklad.Rows
 
                 writer.WriteLine("<tr>")
 
-                Dim _str As String = "<td><p>" & row.Cells(0).Value.ToString & "</p></td><td><p>" & row.Cells(1).Value.ToString & "</p></td><td><p>" & row.Cells(2).Value.ToString & "</p></td><td><p>" & row.Cells(3).Value.ToString & "</p></td><td><p>" & row.Cells(4).Value.ToString & "</p></td><td><p>" & row.Cells(5).Value.ToString & "</p></td><td><p>" & row.Cells(6).Value.ToString & "</p></td>"
+                Dim _str As String = "<td><p>" & row.Cells(0).Value.ToString & "</p></td><td><p>" & Replace(Replace(Replace(row.Cells(1).Value.ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</p></td><td><p>" & row.Cells(2).Value.ToString & "</p></td><td><p>" & row.Cells(3).Value.ToString & "</p></td><td><p>" & row.Cells(4).Value.ToString & "</p></td><td><p>" & row.Cells(5).Value.ToString & "</p></td><td><p>" & Replace(Replace(Replace(row.Cells(6).Value.ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</p></td>"
 
                 writer.WriteLine(_str)
                 writer.WriteLine("</tr>")
@@ -368,12 +374,11 @@ Public Class sklad
             writer.WriteLine("</center></body>")
             writer.WriteLine("</html>")
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Ошибка экспорта")
         End Try
 
-        ' Write errors are swallowed above, so the writer is still closed and a partly written
-        ' file may remain.
+        ' After a write error the writer is still closed, and a partly written file may remain.
         If Not (writer Is Nothing) Then writer.Close()
 
     End Sub

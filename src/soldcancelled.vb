@@ -71,11 +71,13 @@ Public Class soldcancelled
         DataGridView2.Rows.Clear()
         'далее делаем выборку( продавца ) из таблицы contacts
         If orderInfo.CurrentCell Is Nothing Then
+            My.Forms.obzor.myConn.Close()
             Exit Sub
         End If
 
         ' Rows with an empty order number have no items to look up.
         If String.IsNullOrEmpty(CStr(orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value)) Then
+            My.Forms.obzor.myConn.Close()
             Exit Sub
         End If
 
@@ -98,6 +100,7 @@ Public Class soldcancelled
             contact_name.SetValue(Selected_reader.Item(3).ToString, 3)
             DataGridView2.Rows.Add(contact_name)
         End While
+        Selected_reader.Close()
 
         If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then
             My.Forms.obzor.myConn.Close()
@@ -231,10 +234,11 @@ Public Class soldcancelled
             If My.Forms.obzor.myConn.State <> ConnectionState.Open Then
                 My.Forms.obzor.myConn.Open()
             End If
-            ' Any failure of the delete is ignored, and the connection is closed either way.
+            ' A failure of the delete is shown, and the connection is closed either way.
             Dim Delete_command As New SqlCeCommand("DELETE FROM cancelled", My.Forms.obzor.myConn)
             Delete_command.ExecuteNonQuery()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Заказы не удалены")
         End Try
         Try
             If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then
@@ -257,7 +261,8 @@ Public Class soldcancelled
             End If
             Dim Delete_command As New SqlCeCommand("DELETE FROM sold", My.Forms.obzor.myConn)
             Delete_command.ExecuteNonQuery()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Заказы не удалены")
         End Try
         Try
             If My.Forms.obzor.myConn.State <> ConnectionState.Closed Then

@@ -98,6 +98,7 @@ Public Class PendingOrdersTests
                    Arrange()
                    Dim seen As New List(Of String)
                    Dim outcomes As New List(Of String)
+                   Dim failure As String = Nothing
                    Dim form1 As emailclient.Form1 = emailclient.My.MyProject.Forms.Form1
                    InPending(Sub(f)
                                  For Each missing As TextBox In {form1.SMTPtxt, form1.TextBox3, form1.TextBox2}
@@ -114,7 +115,10 @@ Public Class PendingOrdersTests
                                  outcomes.Add(Approve(f))
                                  UI.Exec("UPDATE pending SET customer='C9'")
                                  outcomes.Add(Approve(f))
+                                 UI.Exec("UPDATE pending SET customer='C1', quantity=NULL")
+                                 failure = Approve(f)
                              End Sub)
+                   Assert.StartsWith("Заказ не обработан" & vbNewLine, failure)
                    Assert.Equal({"Не указан сервер SMTP", "В настройках не указан пароль!", "В настройках не указан адрес e-mail"}, seen)
                    Assert.Equal({"Сбой при отправке сообщения электронной почты." & vbNewLine & "Счет не отправлен!",
                                  "Клиент без адреса e-mail" & vbNewLine & "Отправка счета невозможна",

@@ -116,10 +116,19 @@ Public Class RegisterTests
                            s.btnCSV.PerformClick()
                            Edit(s.dgvSklad, 0, 1, "Болты")
                            s.dgvSklad.CurrentCell = s.dgvSklad(1, 1)
+                           ' The duplicate check sees "P`1"; the row is added as "P1", which saving refuses.
+                           s.txtID.Text = "P`1"
+                           s.btnAddRow.PerformClick()
                            UI.AnswerBox(seen, DialogResult.Yes)
+                           UI.AnswerBox(seen)
+                           s.Close()
+                           Assert.True(s.Visible)
+                           s.dgvSklad.CurrentCell = s.dgvSklad(1, 2)
+                           s.btnDelRow.PerformClick()
                            s.Close()
                        End Sub)
-                   Assert.Equal({"Сохранить изменения?"}, seen)
+                   Assert.Equal("Сохранить изменения?", seen(0))
+                   Assert.Contains("productID", seen(1))
                    Assert.Equal({"Болты", "Гвозди"}, UI.Query("SELECT productName FROM warehouse ORDER BY productID"))
                    Dim html As String = IO.File.ReadAllText(file, Encoding.GetEncoding(1251))
                    Assert.Contains("<td><p>ID</p></td><td><p>Наименование</p></td>", html)
@@ -179,10 +188,25 @@ Public Class RegisterTests
                            c.dgvClients.CancelEdit()
                            Assert.Equal(1, c.dgvClients.RowCount)
                            c.btnChanges.PerformClick()
+                           ' Saving a duplicate ID fails; the entry stays, and so does the form.
+                           c.txtID.Text = "C`1"
+                           c.txtEmail.Text = "x@example.com"
+                           c.txtSkidka.Text = ""
+                           c.btnAddRow.PerformClick()
+                           UI.AnswerBox(seen)
+                           c.btnChanges.PerformClick()
+                           Assert.Equal(2, c.dgvClients.RowCount)
+                           UI.AnswerBox(seen, DialogResult.Yes)
+                           UI.AnswerBox(seen)
+                           c.Close()
+                           Assert.True(c.Visible)
+                           UI.AnswerBox(seen, DialogResult.No)
                        End Sub)
                    Assert.Equal({"ID клиента должен быть указан обязательно", "Адрес e-mail должен быть указан обязательно", "Неверный адрес e-mail",
                                  "Элемент с таким ID уже присутствует! Измените ID добавляемого клиента", "Скидка не может быть отрицательным числом",
-                                 "Введен неверный адрес e-mail", "Скидка не может быть отрицательным числом"}, seen)
+                                 "Введен неверный адрес e-mail", "Скидка не может быть отрицательным числом"}, seen.Take(7))
+                   Assert.Contains("clientID", seen(7))
+                   Assert.Equal({seen(7), "Сохранить изменения?", seen(7), "Сохранить изменения?"}, seen.Skip(7))
                    Assert.Equal({"C1|a@example.com|5"}, UI.Query("SELECT clientID || '|' || clientEmail || '|' || discount FROM clients"))
                End Sub)
     End Sub

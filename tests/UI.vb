@@ -119,7 +119,7 @@ Public Module UI
 
     ''' <summary>Answers the next message box with the given button, keeping its text in seen.</summary>
     Public Sub AnswerBox(ByVal seen As List(Of String), Optional ByVal result As DialogResult = DialogResult.OK)
-        AnswerWhen(Function(f) f.GetType().Name = "MessageBoxForm",
+        AnswerWhen(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso Not answeredBoxes.Contains(f),
                    Sub(f)
                        seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                        f.DialogResult = result

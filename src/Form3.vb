@@ -59,8 +59,7 @@ Public Class Form3
         End If
 
         'Строка соединения с базой
-        Dim razmerdannihv As String = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
-        myConnect.ConnectionString = razmerdannihv
+        myConnect.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
 
         'Отображаем список заказов
         pokazat()
@@ -173,9 +172,9 @@ Public Class Form3
             MsgBox("В директории расположения программы отсутствует файл шаблона счета на оплату template.xlt", MsgBoxStyle.Exclamation, "Внимание!")
             Exit Sub
         End If
-        Dim writer As New Security.Permissions.FileIOPermission(Security.Permissions.FileIOPermissionAccess.Write, Application.StartupPath.ToString & "\orders")
+        Dim fileIOperms As New Security.Permissions.FileIOPermission(Security.Permissions.FileIOPermissionAccess.Write, Application.StartupPath.ToString & "\orders")
         Try
-            writer.Demand()
+            fileIOperms.Demand()
         Catch ex As Security.SecurityException
             MsgBox("Нет доступа для записи в папку orders", MsgBoxStyle.Critical, "Внимание!")
 
@@ -374,9 +373,7 @@ Public Class Form3
     Public Function makeORDERhtml2() As Boolean
 
         Dim strsend As String = ""
-        Dim strTovars As String = ""
         Dim SummaPrice As Decimal = 0
-        Dim OnePrice As Decimal = 0
         Dim re As StreamReader
         Try
             re = New StreamReader(Application.StartupPath.ToString & "\template.html")
@@ -464,8 +461,7 @@ Public Class Form3
                 End Try
                 Return False
             End Try
-            Dim sqlt As SqlCeTransaction = Nothing
-            sqlt = myConnect.BeginTransaction()
+            Dim sqlt As SqlCeTransaction = myConnect.BeginTransaction()
             If bw3.CancellationPending Then
                 myConnect.Close()
                 Exit Function
@@ -588,8 +584,7 @@ Public Class Form3
                 strerror = "Заказ не обработан. Ошибка записи в резерв."
                 Return False
             End Try
-            Dim sqlt As SqlCeTransaction = Nothing
-            sqlt = myConnect.BeginTransaction()
+            Dim sqlt As SqlCeTransaction = myConnect.BeginTransaction()
             If bw3.CancellationPending Then
                 myConnect.Close()
                 Exit Function
@@ -721,7 +716,6 @@ Public Class Form3
             Exit Sub
         End If
 
-        Dim sqlt As SqlCeTransaction = Nothing
         ' перемещаем заказ из pending в cancelled
         ' устанавливаем соединение
         Try
@@ -738,7 +732,7 @@ Public Class Form3
             Exit Sub
         End Try
         ' создаем объект транзакция
-        sqlt = myConnect.BeginTransaction()
+        Dim sqlt As SqlCeTransaction = myConnect.BeginTransaction()
         Try
             ' Same pattern as the reserve move: copy into cancelled and delete from pending in one
             ' transaction. On failure the rollback is silent and the order stays pending.

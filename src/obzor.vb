@@ -55,8 +55,8 @@ Public Class obzor
         frmInfo.autobilling = False
         If My.Settings.LicenseReaded = False Then
 
-            Select Case CInt(License.ShowDialog())
-                Case CInt(Windows.Forms.DialogResult.No), CInt(Windows.Forms.DialogResult.Cancel)
+            Select Case License.ShowDialog()
+                Case Windows.Forms.DialogResult.No, Windows.Forms.DialogResult.Cancel
                     Application.Exit()
                     Exit Sub
             End Select
@@ -165,11 +165,11 @@ Public Class obzor
         Dim myreader As SqlCeDataReader = myConnCommand.ExecuteReader()
         While (myreader.Read)
             ' Lines with a blank order number are not listed.
-            If (("" + myreader(0).ToString()).Trim() <> "") Then
+            If myreader(0).ToString().Trim() <> "" Then
                 dataItem = New String() {"", "", "", ""}
-                dataItem.SetValue("" + myreader(0).ToString(), 0)
-                dataItem.SetValue("" + myreader(3).ToString(), 3)
-                Dim dataStrdate As String = "" + myreader(2).ToString()
+                dataItem.SetValue(myreader(0).ToString(), 0)
+                dataItem.SetValue(myreader(3).ToString(), 3)
+                Dim dataStrdate As String = myreader(2).ToString()
                 ' Keeps the first 10 characters as the date; shorter text, such as from an empty
                 ' reserveDate, is kept whole.
                 dataStrdate = Strings.Left(dataStrdate, 10)
@@ -178,7 +178,7 @@ Public Class obzor
                 dataItem.SetValue(dataStrdate, 2)
                 ' A non-blank payment column marks a paid order. The ship and cancel buttons test
                 ' that column rather than the database.
-                If (("" + myreader(1).ToString()) = "1") Then
+                If myreader(1).ToString() = "1" Then
                     dataItem.SetValue("оплачен", 1)
                 Else
                     dataItem.SetValue("", 1)
@@ -257,14 +257,10 @@ Public Class obzor
             Exit Sub
         End Try
 
-        Dim myTrans As SqlCeTransaction
-        myTrans = Nothing
-
-
         ' Copying to sold, deleting from reserved and taking stock off the warehouse happen in one
         ' transaction. Any failure, including low stock, rolls back all of it and the order stays
         ' reserved.
-        myTrans = myConn.BeginTransaction()
+        Dim myTrans As SqlCeTransaction = myConn.BeginTransaction()
         Dim myConnCommand As SqlCeCommand = New SqlCeCommand
         Dim myConnCommand2 As SqlCeCommand = New SqlCeCommand
         myConnCommand.Connection = myConn
@@ -302,8 +298,8 @@ Public Class obzor
                     Dim warquan As Int32 = 0
                     ' A missing or non-numeric warehouse quantity counts as 0, so such an item
                     ' cannot be shipped unless its quantity is 0.
-                    If myreader.Read() AndAlso IsNumeric(("" + myreader(0).ToString())) Then
-                        warquan = CInt(("" + myreader(0).ToString()))
+                    If myreader.Read() AndAlso IsNumeric(myreader(0).ToString()) Then
+                        warquan = CInt(myreader(0).ToString())
 
                     End If
 
@@ -366,8 +362,7 @@ Public Class obzor
             Exit Sub
         End If
 
-        Dim fileIOperms As FileIOPermission
-        fileIOperms = New FileIOPermission(FileIOPermissionAccess.Write, Application.StartupPath.ToString() & "\orders")
+        Dim fileIOperms As New FileIOPermission(FileIOPermissionAccess.Write, Application.StartupPath.ToString() & "\orders")
 
         Try
             fileIOperms.Demand()
@@ -449,9 +444,7 @@ Public Class obzor
             Exit Sub
         End Try
 
-        Dim myTrans As SqlCeTransaction
-        myTrans = Nothing
-        myTrans = myConn.BeginTransaction
+        Dim myTrans As SqlCeTransaction = myConn.BeginTransaction
         Try
             Dim myConnCommand As SqlCeCommand = New SqlCeCommand("INSERT INTO cancelled (productID,productName,quantity,price,customer,customerName,reserveDate,orderN) (SELECT productID,productName,quantity,price,customer,customerName,reserveDate,orderN FROM reserved WHERE orderN=@orderN)", myConn)
             myConnCommand.Parameters.AddWithValue("@orderN", orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value.ToString)
@@ -591,10 +584,10 @@ Public Class obzor
         dataItem = New String() {"", "", "", ""}
         While (myreader.Read)
 
-            dataItem.SetValue("" + myreader(0).ToString(), 0)
-            dataItem.SetValue("" + myreader(1).ToString(), 1)
-            dataItem.SetValue("" + myreader(2).ToString(), 2)
-            dataItem.SetValue("" + myreader(3).ToString(), 3)
+            dataItem.SetValue(myreader(0).ToString(), 0)
+            dataItem.SetValue(myreader(1).ToString(), 1)
+            dataItem.SetValue(myreader(2).ToString(), 2)
+            dataItem.SetValue(myreader(3).ToString(), 3)
             DataGridView2.Rows.Add(dataItem)
         End While
 
@@ -608,11 +601,11 @@ Public Class obzor
 
         Dim orderSumOut As Decimal = 0
 
-        For Each Str2 As DataGridViewRow In DataGridView2.Rows
-            If Not String.IsNullOrEmpty(Str2.Cells(2).Value) And Not String.IsNullOrEmpty(Str2.Cells(1).Value) Then
+        For Each row As DataGridViewRow In DataGridView2.Rows
+            If Not String.IsNullOrEmpty(row.Cells(2).Value) And Not String.IsNullOrEmpty(row.Cells(1).Value) Then
                 ' Each line adds price times quantity, and the running total is rounded to 2
                 ' places after every line. For example, 3 at 10.005 gives 30.015, stored as 30.02.
-                orderSumOut += CDec(Str2.Cells(3).Value) * CInt(Str2.Cells(2).Value)
+                orderSumOut += CDec(row.Cells(3).Value) * CInt(row.Cells(2).Value)
 
                 orderSumOut = Math.Round(orderSumOut, 2)
 

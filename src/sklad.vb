@@ -15,10 +15,7 @@ Public Class sklad
         ' GetChanges returns Nothing when no row was added, edited or deleted since the last load
         ' or save.
         If ds.GetChanges IsNot Nothing Then
-            Dim n As Integer
-            n = MsgBox("Сохранить изменения?", MsgBoxStyle.YesNo, "Информация была изменена")
-            ' 6 is the Yes result of MsgBox.
-            If n = 6 Then
+            If MsgBox("Сохранить изменения?", MsgBoxStyle.YesNo, "Информация была изменена") = MsgBoxResult.Yes Then
 
                 ' The save handler ignores sender and e, so Nothing is passed for both. If the
                 ' save fails, the form stays open with the changes.
@@ -260,28 +257,28 @@ Public Class sklad
 
     Private Sub txtNDS_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNDS.KeyPress
 
-        ' 8 is Backspace and 7 is BEL. Pasted text is not filtered here.
-        If Char.IsDigit(e.KeyChar) = False And Asc(e.KeyChar) <> 8 And Asc(e.KeyChar) <> 7 Then
+        ' 7 is BEL. Pasted text is not filtered here.
+        If Char.IsDigit(e.KeyChar) = False And e.KeyChar <> ControlChars.Back And Asc(e.KeyChar) <> 7 Then
             e.Handled = True
         End If
 
     End Sub
 
     Private Sub txtTransit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTransit.KeyPress
-        If Char.IsDigit(e.KeyChar) = False And Asc(e.KeyChar) <> 8 And Asc(e.KeyChar) <> 7 Then
+        If Char.IsDigit(e.KeyChar) = False And e.KeyChar <> ControlChars.Back And Asc(e.KeyChar) <> 7 Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub txtQuantity_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtQuantity.KeyPress
-        If Char.IsDigit(e.KeyChar) = False And Asc(e.KeyChar) <> 8 And Asc(e.KeyChar) <> 7 Then
+        If Char.IsDigit(e.KeyChar) = False And e.KeyChar <> ControlChars.Back And Asc(e.KeyChar) <> 7 Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub txtPrice_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPrice.KeyPress
         ' Price alone also accepts 44, the comma, as a decimal separator.
-        If Char.IsDigit(e.KeyChar) = False And Asc(e.KeyChar) <> 8 And Asc(e.KeyChar) <> 7 And Asc(e.KeyChar) <> 44 Then
+        If Char.IsDigit(e.KeyChar) = False And e.KeyChar <> ControlChars.Back And Asc(e.KeyChar) <> 7 And Asc(e.KeyChar) <> 44 Then
             e.Handled = True
         End If
     End Sub
@@ -365,9 +362,7 @@ Public Class sklad
 
                 writer.WriteLine("<tr>")
 
-                Dim _str As String = "<td><p>" & row.Cells(0).Value.ToString & "</p></td><td><p>" & Replace(Replace(Replace(row.Cells(1).Value.ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</p></td><td><p>" & row.Cells(2).Value.ToString & "</p></td><td><p>" & row.Cells(3).Value.ToString & "</p></td><td><p>" & row.Cells(4).Value.ToString & "</p></td><td><p>" & row.Cells(5).Value.ToString & "</p></td><td><p>" & Replace(Replace(Replace(row.Cells(6).Value.ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</p></td>"
-
-                writer.WriteLine(_str)
+                writer.WriteLine("<td><p>" & row.Cells(0).Value.ToString & "</p></td><td><p>" & Replace(Replace(Replace(row.Cells(1).Value.ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</p></td><td><p>" & row.Cells(2).Value.ToString & "</p></td><td><p>" & row.Cells(3).Value.ToString & "</p></td><td><p>" & row.Cells(4).Value.ToString & "</p></td><td><p>" & row.Cells(5).Value.ToString & "</p></td><td><p>" & Replace(Replace(Replace(row.Cells(6).Value.ToString, "&", "&amp;"), "<", "&lt;"), ">", "&gt;") & "</p></td>")
                 writer.WriteLine("</tr>")
             Next
             writer.WriteLine("</table>")

@@ -6,11 +6,9 @@ Public Class clients
     Private flag As Boolean
 
     Private Sub clients_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim tt As Integer
         ' GetChanges returns Nothing when no row was added, edited or deleted.
-        If ds2.GetChanges Is Nothing = False Then
-            tt = MsgBox("Сохранить изменения?", vbYesNo, "Информация была изменена")
-            If tt = vbYes Then
+        If ds2.GetChanges IsNot Nothing Then
+            If MsgBox("Сохранить изменения?", vbYesNo, "Информация была изменена") = vbYes Then
                 ' The handler ignores its arguments, so calling it with Nothing is enough. If the
                 ' save fails, the edits are still there and the form stays open.
                 btnChanges_Click(Nothing, Nothing)
@@ -98,7 +96,7 @@ Public Class clients
         Dim objCmdBuilder As New SqlCeCommandBuilder(ada)
         Try
             Dim n As Integer = ada.Update(ds2, "clients") ' этот метод возвращает число успешно обновленных записей
-            lblUpdated.Text = "Обновлено " & CStr(n)
+            lblUpdated.Text = "Обновлено " & n
             tmr1.Enabled = True
         Catch ex As SqlCeException
             If ex.NativeError = 25005 Then

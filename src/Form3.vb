@@ -98,9 +98,6 @@ Public Class Form3
             If myReader.Item(0).ToString.Trim <> "" Then
                 ' Вынесем номер в таблицу
                 Dim rowarr(2) As String
-                rowarr(0) = ""
-                rowarr(1) = ""
-                rowarr(2) = ""
                 rowarr.SetValue(myReader.Item(0).ToString, 0)
                 Dim strdate As String = myReader.Item(1).ToString
                 ' Keeps the first ten characters of the date-time text, which is the date part. A

@@ -69,21 +69,20 @@ Public Class soldcancelled
         End Try
 
         DataGridView2.Rows.Clear()
-        'далее делаем выборку( продавца ) из таблицы contacts
+        'далее делаем выборку товаров заказа из таблицы sold или cancelled
         If orderInfo.CurrentCell Is Nothing Then
             My.Forms.obzor.myConn.Close()
             Exit Sub
         End If
 
         ' Rows with an empty order number have no items to look up.
-        If String.IsNullOrEmpty(CStr(orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value)) Then
+        If String.IsNullOrEmpty(orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value) Then
             My.Forms.obzor.myConn.Close()
             Exit Sub
         End If
 
         Dim Selected_command As New SqlCeCommand
-        Dim Selected_reader As SqlCeDataReader
-        Dim contact_name(3) As String
+        Dim dataItem(3) As String
         If RadioSold.Checked = True Then
             Selected_command.Connection = My.Forms.obzor.myConn
             Selected_command.CommandText = "SELECT productID, productName, quantity, price FROM sold  WHERE orderN=@orderN"
@@ -92,13 +91,13 @@ Public Class soldcancelled
             Selected_command.CommandText = "SELECT productID, productName, quantity, price FROM cancelled  WHERE orderN=@orderN"
         End If
         Selected_command.Parameters.AddWithValue("@orderN", orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value.ToString)
-        Selected_reader = Selected_command.ExecuteReader()
+        Dim Selected_reader As SqlCeDataReader = Selected_command.ExecuteReader()
         While Selected_reader.Read
-            contact_name.SetValue(Selected_reader.Item(0).ToString, 0)
-            contact_name.SetValue(Selected_reader.Item(1).ToString, 1)
-            contact_name.SetValue(Selected_reader.Item(2).ToString, 2)
-            contact_name.SetValue(Selected_reader.Item(3).ToString, 3)
-            DataGridView2.Rows.Add(contact_name)
+            dataItem.SetValue(Selected_reader.Item(0).ToString, 0)
+            dataItem.SetValue(Selected_reader.Item(1).ToString, 1)
+            dataItem.SetValue(Selected_reader.Item(2).ToString, 2)
+            dataItem.SetValue(Selected_reader.Item(3).ToString, 3)
+            DataGridView2.Rows.Add(dataItem)
         End While
         Selected_reader.Close()
 
@@ -121,9 +120,6 @@ Public Class soldcancelled
         myconnec = New SqlCeConnection
         myconnec.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
 
-        Dim Grab_Sold As SqlCeCommand
-        Dim Grab_Sold_Reader As SqlCeDataReader
-
         Try
             If myconnec.State <> ConnectionState.Open Then
                 myconnec.Open()
@@ -139,39 +135,36 @@ Public Class soldcancelled
             Exit Sub
         End Try
 
-        Grab_Sold = New SqlCeCommand
-        Grab_Sold.Connection = myconnec
+        Dim Grab_Orders As New SqlCeCommand
+        Grab_Orders.Connection = myconnec
 
         If RadioSold.Checked = True Then
             ' The table holds one row per item; grouping gives one row per order, and MAX picks a
             ' single date and customer name from its items.
-            Grab_Sold.CommandText = "SELECT orderN, MAX(reserveDate), max(customerName) FROM sold GROUP BY orderN"
+            Grab_Orders.CommandText = "SELECT orderN, MAX(reserveDate), max(customerName) FROM sold GROUP BY orderN"
         Else
-            Grab_Sold.CommandText = "SELECT orderN, MAX(reserveDate), max(customerName) FROM cancelled GROUP BY orderN"
+            Grab_Orders.CommandText = "SELECT orderN, MAX(reserveDate), max(customerName) FROM cancelled GROUP BY orderN"
         End If
 
-        Grab_Sold_Reader = Grab_Sold.ExecuteReader
+        Dim Grab_Orders_Reader As SqlCeDataReader = Grab_Orders.ExecuteReader
 
-        While Grab_Sold_Reader.Read()
+        While Grab_Orders_Reader.Read()
 
             ' After a cancel request the remaining rows are still read but not shown, and the list
             ' is flagged as cut short.
             If bwSold.CancellationPending = False Then
                 ' Rows with a blank order number are skipped.
-                If Grab_Sold_Reader.Item(0).ToString.Trim() <> "" Then
-                    Dim contact_name(2) As String
-                    contact_name(0) = ""
-                    contact_name(1) = ""
-                    contact_name(2) = ""
-                    contact_name(0) = Grab_Sold_Reader.Item(0).ToString
-                    Dim datesince As String = Grab_Sold_Reader.Item(1).ToString
+                If Grab_Orders_Reader.Item(0).ToString.Trim() <> "" Then
+                    Dim dataItem(2) As String
+                    dataItem(0) = Grab_Orders_Reader.Item(0).ToString
+                    Dim datesince As String = Grab_Orders_Reader.Item(1).ToString
                     ' Keeps only the first 10 characters of the date text; shorter text is kept
                     ' whole.
                     datesince = Strings.Left(datesince, 10)
-                    contact_name(1) = datesince
-                    contact_name(2) = Grab_Sold_Reader.Item(2).ToString
+                    dataItem(1) = datesince
+                    dataItem(2) = Grab_Orders_Reader.Item(2).ToString
                     ' The percentage is not used; only the three-value array in UserState matters.
-                    bwSold.ReportProgress(1, contact_name)
+                    bwSold.ReportProgress(1, dataItem)
                 End If
             Else
                 otmeneno = True
@@ -182,11 +175,11 @@ Public Class soldcancelled
     End Sub
 
     Private Sub bwSold_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bwSold.ProgressChanged
-        Dim contact_name() As String = CType(e.UserState, String())
-        Dim ROW As New DataGridViewRow
-        ROW.CreateCells(orderInfo)
-        ROW.SetValues(New Object() {contact_name(0), contact_name(1), contact_name(2)})
-        orderInfo.Rows.Add(ROW)
+        Dim dataItem() As String = CType(e.UserState, String())
+        Dim row As New DataGridViewRow
+        row.CreateCells(orderInfo)
+        row.SetValues(New Object() {dataItem(0), dataItem(1), dataItem(2)})
+        orderInfo.Rows.Add(row)
     End Sub
 
     Private Sub bwSold_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwSold.RunWorkerCompleted

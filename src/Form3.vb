@@ -59,7 +59,7 @@ Public Class Form3
         End If
 
         'Строка соединения с базой
-        myConnect.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+        myConnect.ConnectionString = "DataSource=" & Application.StartupPath & "\database.sdf"
 
         'Отображаем список заказов
         pokazat()
@@ -161,15 +161,15 @@ Public Class Form3
             MsgBox("В директории расположения программы папка orders для сохранения счетов", MsgBoxStyle.Exclamation, "Внимание!")
             Exit Sub
         End If
-        If Form1.RadioHTML.Checked And Not obzor.chekfileexist(Application.StartupPath.ToString & "\template.html") Then
+        If Form1.RadioHTML.Checked And Not obzor.chekfileexist(Application.StartupPath & "\template.html") Then
             MsgBox("В директории расположения программы отсутствует файл шаблона счета на оплату template.html", MsgBoxStyle.Exclamation, "Внимание!")
             Exit Sub
         End If
-        If Form1.RadioExcel.Checked And Not obzor.chekfileexist(Application.StartupPath.ToString & "\template.xlt") Then
+        If Form1.RadioExcel.Checked And Not obzor.chekfileexist(Application.StartupPath & "\template.xlt") Then
             MsgBox("В директории расположения программы отсутствует файл шаблона счета на оплату template.xlt", MsgBoxStyle.Exclamation, "Внимание!")
             Exit Sub
         End If
-        Dim fileIOperms As New Security.Permissions.FileIOPermission(Security.Permissions.FileIOPermissionAccess.Write, Application.StartupPath.ToString & "\orders")
+        Dim fileIOperms As New Security.Permissions.FileIOPermission(Security.Permissions.FileIOPermissionAccess.Write, Application.StartupPath & "\orders")
         Try
             fileIOperms.Demand()
         Catch ex As Security.SecurityException
@@ -223,8 +223,8 @@ Public Class Form3
         smtpservname = Form1.SMTPtxt.Text
         smtpsubj = Form1.txtSubject.Text
         smtptxt = Form1.txtPisma.Text
-        useremail = Form1.TextBox2.Text.ToString()
-        passemail = Form1.TextBox3.Text.ToString()
+        useremail = Form1.TextBox2.Text
+        passemail = Form1.TextBox3.Text
 
         sslilinet = False
         ' узнаем, нужно ли использовать ssl
@@ -239,7 +239,7 @@ Public Class Form3
     ''' </summary>
     Public Function processOrder(ByVal orderN As String, ByVal format As String) As String
         OrderFormat2 = format
-        myConnect.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+        myConnect.ConnectionString = "DataSource=" & Application.StartupPath & "\database.sdf"
         orderN2 = orderN
         strerror = "Заказ обработан. Счет отправлен"
         orderok()
@@ -264,7 +264,7 @@ Public Class Form3
 
 
         Dim myCommand2 As SqlCeCommand = New SqlCeCommand("SELECT productID, productName, quantity, price, customer, customerName, nds, measure, clientAdress, clientBank FROM pending WHERE pending.orderN=@orderN", myConnect)
-        myCommand2.Parameters.AddWithValue("@orderN", orderN2.ToString)
+        myCommand2.Parameters.AddWithValue("@orderN", orderN2)
         Dim myReader2 As SqlCeDataReader = myCommand2.ExecuteReader
         ' Arrays start at length 1 and grow by one per row, so all seven stay the same length.
         ' With no rows they keep one default element.
@@ -373,7 +373,7 @@ Public Class Form3
         Dim SummaPrice As Decimal = 0
         Dim re As StreamReader
         Try
-            re = New StreamReader(Application.StartupPath.ToString & "\template.html")
+            re = New StreamReader(Application.StartupPath & "\template.html")
             strsend = re.ReadToEnd
             re.Close()
         Catch ex As Exception
@@ -382,13 +382,13 @@ Public Class Form3
         End Try
         ' формируем html счет
         Try
-            strsend = Replace(strsend, "<ordern>", orderN2.ToString)
+            strsend = Replace(strsend, "<ordern>", orderN2)
             ' Day and month are not zero-padded. Day 5 of month 3 gives "5.3." followed by the
             ' year.
             strsend = Replace(strsend, "<orderdate>", Now.Day.ToString + "." + Now.Month.ToString + "." + Now.Year.ToString)
-            strsend = Replace(strsend, "<clientline1>", customerName2.ToString)
-            strsend = Replace(strsend, "<clientline2>", customerAdress2.ToString)
-            strsend = Replace(strsend, "<clientline3>", customerBank2.ToString)
+            strsend = Replace(strsend, "<clientline1>", customerName2)
+            strsend = Replace(strsend, "<clientline2>", customerAdress2)
+            strsend = Replace(strsend, "<clientline3>", customerBank2)
             ' Формируем строку с перечнем заказанных товаров
             Dim strproduct As String = ""
 
@@ -420,7 +420,7 @@ Public Class Form3
         Dim writer As StreamWriter = Nothing
         Try
             ' Written in Windows-1251 and overwrites any earlier invoice for the same order.
-            writer = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".html", False, System.Text.Encoding.GetEncoding(1251))
+            writer = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath & "\orders\" & orderN2 & ".html", False, System.Text.Encoding.GetEncoding(1251))
             writer.Write(strsend)
         Catch ex As Exception
             ' A partly written invoice is closed and not sent.
@@ -469,7 +469,7 @@ Public Class Form3
                 ' order therefore ends up in exactly one of the two tables. Only the eight listed
                 ' columns are carried over.
                 Dim myCommand3 As SqlCeCommand = New SqlCeCommand("INSERT INTO reserved(productID, productName, quantity, price, customer, customerName, reserveDate, orderN) (SELECT productID, productName, quantity, price, customer, customerName, reserveDate, orderN FROM pending WHERE orderN=@orderN)", myConnect)
-                myCommand3.Parameters.AddWithValue("@orderN", orderN2.ToString)
+                myCommand3.Parameters.AddWithValue("@orderN", orderN2)
                 myCommand3.Transaction = sqlt
                 myCommand3.ExecuteNonQuery()
 
@@ -509,17 +509,17 @@ Public Class Form3
         Try
             ' Adding a workbook from the .xlt creates a new book and leaves the template file
             ' unchanged.
-            oBook = oBooks.Add((Application.StartupPath.ToString & "\template.xlt"))
+            oBook = oBooks.Add((Application.StartupPath & "\template.xlt"))
             ' The template must contain a sheet with this exact name.
             oSheet = oBook.Worksheets("заказ")
             oSheet.Activate()
 
             ' F1 gets the order number, B10–B12 the client lines and F2 the date. Product lines start
             ' at row 17.
-            oSheet.Range(oSheet.Cells(1, 6), oSheet.Cells(1, 6)).Value = orderN2.ToString
-            oSheet.Range(oSheet.Cells(10, 2), oSheet.Cells(10, 2)).Value = customerName2.ToString
-            oSheet.Range(oSheet.Cells(11, 2), oSheet.Cells(11, 2)).Value = customerAdress2.ToString
-            oSheet.Range(oSheet.Cells(12, 2), oSheet.Cells(12, 2)).Value = customerBank2.ToString
+            oSheet.Range(oSheet.Cells(1, 6), oSheet.Cells(1, 6)).Value = orderN2
+            oSheet.Range(oSheet.Cells(10, 2), oSheet.Cells(10, 2)).Value = customerName2
+            oSheet.Range(oSheet.Cells(11, 2), oSheet.Cells(11, 2)).Value = customerAdress2
+            oSheet.Range(oSheet.Cells(12, 2), oSheet.Cells(12, 2)).Value = customerBank2
             oSheet.Range(oSheet.Cells(2, 6), oSheet.Cells(2, 6)).Value = Now.Day.ToString + "." + Now.Month.ToString + "." + Now.Year.ToString
 
 
@@ -535,7 +535,7 @@ Public Class Form3
             oExcel.DisplayAlerts = False
             ' xlWorkbookNormal writes the .xls format that matches the extension and the name
             ' sendAnswer attaches.
-            oBook.SaveAs((Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".xls"), Excel.XlFileFormat.xlWorkbookNormal, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Excel.XlSaveAsAccessMode.xlNoChange, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
+            oBook.SaveAs((Application.StartupPath & "\orders\" & orderN2 & ".xls"), Excel.XlFileFormat.xlWorkbookNormal, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Excel.XlSaveAsAccessMode.xlNoChange, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
             oExcel.DisplayAlerts = True
         Catch
             ' Excel is closed, without saving, also when filling or saving the book fails.
@@ -588,7 +588,7 @@ Public Class Form3
             End If
             Try
                 Dim myCommand3 As SqlCeCommand = New SqlCeCommand("INSERT INTO reserved(productID, productName, quantity, price, customer, customerName, reserveDate, orderN) (SELECT productID, productName, quantity, price, customer, customerName, reserveDate, orderN FROM pending WHERE orderN=@orderN)", myConnect)
-                myCommand3.Parameters.AddWithValue("@orderN", orderN2.ToString)
+                myCommand3.Parameters.AddWithValue("@orderN", orderN2)
                 myCommand3.Transaction = sqlt
                 myCommand3.ExecuteNonQuery()
 
@@ -641,9 +641,9 @@ Public Class Form3
             Try
                 If OrderFormat2 = "EXCEL" Then
                     ' An invoice file that cannot be attached stops the send.
-                    mail2.Attachments.Add(New System.Net.Mail.Attachment(Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".xls"))
+                    mail2.Attachments.Add(New System.Net.Mail.Attachment(Application.StartupPath & "\orders\" & orderN2 & ".xls"))
                 Else
-                    mail2.Attachments.Add(New System.Net.Mail.Attachment(Application.StartupPath.ToString & "\orders\" & orderN2.ToString & ".html"))
+                    mail2.Attachments.Add(New System.Net.Mail.Attachment(Application.StartupPath & "\orders\" & orderN2 & ".html"))
                 End If
             Catch
                 If Not bw3.CancellationPending Then strerror = "Не удалось приложить файл счета к письму." & vbNewLine & "Счет не отправлен!"

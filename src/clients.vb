@@ -134,7 +134,7 @@ Public Class clients
         End If
 
         For Each dgr As DataGridViewRow In dgvClients.Rows
-            If dgr.Cells(0).Value.ToString = txtID.Text.ToString Then
+            If dgr.Cells(0).Value.ToString = txtID.Text Then
                 MsgBox("Элемент с таким ID уже присутствует! Измените ID добавляемого клиента", vbOKOnly, "Внимание")
                 Exit Sub
             End If

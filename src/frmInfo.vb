@@ -50,7 +50,7 @@ Public Class frmInfo
     ''' <summary>The timer's run: receiving, then processing, with no dialog and no message box.</summary>
     Public Sub avto()
         ' The checks of the buttons "Получить почту" and "Обработать почту"; a run without them is skipped.
-        Dim path As String = Application.StartupPath.ToString
+        Dim path As String = Application.StartupPath
         If Not obzor.chekfileexist(path & "\database.sdf") Or Not obzor.checkdirexist() Then Exit Sub
         If Not obzor.chekfileexist(path & If(Form1.RadioExcel.Checked, "\template.xlt", "\template.html")) Then Exit Sub
         If Form1.TextBox3.Text.Trim = "" Or Form1.TextBox2.Text.Trim = "" Or Form1.SMTPtxt.Text.Trim = "" Or Form1.SMTPPORTtxt.Text.Trim = "" Then Exit Sub
@@ -76,7 +76,7 @@ Public Class frmInfo
 
     Private Function openDatabase() As SqlCeConnection
         Dim conn As New SqlCeConnection
-        conn.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+        conn.ConnectionString = "DataSource=" & Application.StartupPath & "\database.sdf"
         conn.Open()
         Return conn
     End Function

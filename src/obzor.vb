@@ -65,17 +65,17 @@ Public Class obzor
 
         ' The database and the SQL Server Compact libraries must sit next to the executable. If
         ' any is missing the program exits before a connection is created.
-        If chekfileexist(Application.StartupPath.ToString & "\database.sdf") = False Then
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then
             MsgBox("В директории расположения программы отстутствует файл database.sdf", MsgBoxStyle.Exclamation, "Внимание!")
             Application.Exit()
             Exit Sub
         End If
-        If chekfileexist(Application.StartupPath.ToString & "\System.Data.SqlServerCe.dll") = False Then
+        If chekfileexist(Application.StartupPath & "\System.Data.SqlServerCe.dll") = False Then
             MsgBox("В директории расположения программы отстутствует необходимый файл System.Data.SqlServerCe.dll", MsgBoxStyle.Exclamation, "Внимание! Программа установлена не полностью")
             Application.Exit()
             Exit Sub
         End If
-        If chekfileexist(Application.StartupPath.ToString & "\sqlcecompact35.dll") = False Then
+        If chekfileexist(Application.StartupPath & "\sqlcecompact35.dll") = False Then
             MsgBox("В директории расположения программы отстутствует необходимый файл sqlcecompact35.dll", MsgBoxStyle.Exclamation, "Внимание! Программа установлена не полностью")
             Application.Exit()
             Exit Sub
@@ -104,7 +104,7 @@ Public Class obzor
         End Try
 
         ' Without the Excel interop assembly the Excel option is disabled.
-        If chekfileexist(Application.StartupPath.ToString & "\Interop.Microsoft.Office.Interop.Excel.dll") = False Then
+        If chekfileexist(Application.StartupPath & "\Interop.Microsoft.Office.Interop.Excel.dll") = False Then
 
             If Form1.RadioExcel.Checked = True Then
                 Form1.RadioExcel.Checked = False
@@ -122,7 +122,7 @@ Public Class obzor
 
         'Cсылка на БД
         myConn = New SqlCeConnection
-        myConn.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+        myConn.ConnectionString = "DataSource=" & Application.StartupPath & "\database.sdf"
 
         showOrders()
     End Sub
@@ -342,17 +342,17 @@ Public Class obzor
     End Sub
 
     Private Sub checkemails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkemails.Click
-        If chekfileexist(Application.StartupPath.ToString & "\database.sdf") = False Then
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then
             Exit Sub
         End If
         ' The template for the chosen invoice format and the orders folder must exist before mail
         ' is processed.
-        If Form1.RadioHTML.Checked And chekfileexist(Application.StartupPath.ToString & "\template.html") = False Then
+        If Form1.RadioHTML.Checked And chekfileexist(Application.StartupPath & "\template.html") = False Then
             MsgBox("В директории расположения программы отсутствует файл шаблона счета на оплату template.html", MsgBoxStyle.Exclamation, "Внимание!")
             Exit Sub
         End If
 
-        If Form1.RadioExcel.Checked And chekfileexist(Application.StartupPath.ToString & "\template.xlt") = False Then
+        If Form1.RadioExcel.Checked And chekfileexist(Application.StartupPath & "\template.xlt") = False Then
             MsgBox("В директории расположения программы отсутствует файл шаблона счета на оплату template.xlt", MsgBoxStyle.Exclamation, "Внимание!")
             Exit Sub
         End If
@@ -362,7 +362,7 @@ Public Class obzor
             Exit Sub
         End If
 
-        Dim fileIOperms As New FileIOPermission(FileIOPermissionAccess.Write, Application.StartupPath.ToString() & "\orders")
+        Dim fileIOperms As New FileIOPermission(FileIOPermissionAccess.Write, Application.StartupPath & "\orders")
 
         Try
             fileIOperms.Demand()
@@ -478,7 +478,7 @@ Public Class obzor
 
 
     Public Function checkdirexist() As Boolean
-        Dim di As New DirectoryInfo(Application.StartupPath.ToString() & "\orders")
+        Dim di As New DirectoryInfo(Application.StartupPath & "\orders")
         If (di.Exists) Then
             Return True
         Else
@@ -487,7 +487,7 @@ Public Class obzor
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        If chekfileexist(Application.StartupPath.ToString & "\database.sdf") = False Then
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then
             Exit Sub
         End If
 
@@ -531,7 +531,7 @@ Public Class obzor
     End Sub
 
     Private Sub soldcancellbtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles soldcancellbtn.Click
-        If chekfileexist(Application.StartupPath.ToString & "\database.sdf") = False Then Exit Sub
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then Exit Sub
 
         If autoPost.Checked Then Exit Sub
         soldcancelled.ShowDialog()
@@ -617,7 +617,7 @@ Public Class obzor
 
     Private Sub btnSklad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSklad.Click
 
-        If chekfileexist(Application.StartupPath.ToString() & "\database.sdf") = False Then
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then
             Exit Sub
         End If
 
@@ -627,7 +627,7 @@ Public Class obzor
 
     Private Sub btnClients_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClients.Click
 
-        If chekfileexist(Application.StartupPath.ToString() & "\database.sdf") = False Then
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then
             Exit Sub
         End If
 
@@ -637,7 +637,7 @@ Public Class obzor
 
     Private Sub btnRecievePost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRecievePost.Click
 
-        If chekfileexist(Application.StartupPath.ToString() & "\database.sdf") = False Then
+        If chekfileexist(Application.StartupPath & "\database.sdf") = False Then
             Exit Sub
         End If
 

@@ -187,14 +187,14 @@ Public Class sklad
     Private Sub btnAddRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRow.Click
 
 
-        If txtID.Text.ToString.Trim = "" Then
+        If txtID.Text.Trim = "" Then
             MsgBox("ID товара - обязательное поле. Заполните его, пожалуйста", MsgBoxStyle.OkOnly, "Внимание")
             Exit Sub
         End If
         For Each row As DataGridViewRow In dgvSklad.Rows
 
             ' The duplicate check compares the typed ID with the grid's text for each row.
-            If row.Cells(0).Value.ToString = txtID.Text.ToString Then
+            If row.Cells(0).Value.ToString = txtID.Text Then
 
                 MsgBox("Элемент с таким ID уже присутствует! Измените ID добавляемого товара", MsgBoxStyle.OkOnly, "Внимание")
                 Exit Sub
@@ -351,8 +351,8 @@ Public Class sklad
             writer.WriteLine("<center>")
             writer.WriteLine("<table border=1 bordercolor=#000000>")
             writer.WriteLine("<tr>")
-            writer.WriteLine("<td><p>" & dgvSklad.Columns(0).HeaderText.ToString & "</p></td><td><p>" & dgvSklad.Columns(1).HeaderText.ToString & "</p></td><td><p>" & dgvSklad.Columns(2).HeaderText.ToString & "</p></td><td><p>" & dgvSklad.Columns(3).HeaderText.ToString & "</p></td><td><p>" & dgvSklad.Columns(4).HeaderText.ToString & "</p></td><td><p>" & dgvSklad.Columns(5).HeaderText.ToString & _
-            "</p></td><td><p>" & dgvSklad.Columns(6).HeaderText.ToString & "</p></td>")
+            writer.WriteLine("<td><p>" & dgvSklad.Columns(0).HeaderText & "</p></td><td><p>" & dgvSklad.Columns(1).HeaderText & "</p></td><td><p>" & dgvSklad.Columns(2).HeaderText & "</p></td><td><p>" & dgvSklad.Columns(3).HeaderText & "</p></td><td><p>" & dgvSklad.Columns(4).HeaderText & "</p></td><td><p>" & dgvSklad.Columns(5).HeaderText & _
+            "</p></td><td><p>" & dgvSklad.Columns(6).HeaderText & "</p></td>")
 
             writer.WriteLine("</tr>")
 

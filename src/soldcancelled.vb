@@ -118,7 +118,7 @@ Public Class soldcancelled
     Private Sub bwSold_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwSold.DoWork
 
         myconnec = New SqlCeConnection
-        myconnec.ConnectionString = "DataSource=" & Application.StartupPath.ToString & "\database.sdf"
+        myconnec.ConnectionString = "DataSource=" & Application.StartupPath & "\database.sdf"
 
         Try
             If myconnec.State <> ConnectionState.Open Then

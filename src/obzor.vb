@@ -580,8 +580,7 @@ Public Class obzor
         Dim myConnCommand As SqlCeCommand = New SqlCeCommand("SELECT productID, productName, quantity, price FROM reserved  WHERE orderN=@orderN", myConn)
         myConnCommand.Parameters.AddWithValue("@orderN", orderInfo.Item(0, orderInfo.CurrentCell.RowIndex).Value.ToString)
         Dim myreader As SqlCeDataReader = myConnCommand.ExecuteReader()
-        Dim dataItem() As String
-        dataItem = New String() {"", "", "", ""}
+        Dim dataItem() As String = New String() {"", "", "", ""}
         While (myreader.Read)
 
             dataItem.SetValue(myreader(0).ToString(), 0)
